@@ -1,0 +1,103 @@
+Imports System.Threading
+Imports System.Windows.Forms
+
+''' <summary>
+''' Starts SerialCommandTester through its own start, My.MyApplication.Main, on a UI thread of its
+''' own, in the output folder with no ini unless keepIni, and runs test steps on that thread, where
+''' Window is Form1's default instance.
+''' </summary>
+Friend NotInheritable Class App
+    Implements IDisposable
+
+    Public Shared ReadOnly Folder As String = AppDomain.CurrentDomain.BaseDirectory
+    Private ReadOnly ui As Thread
+    Private ReadOnly shown As New ManualResetEvent(False)
+    Public Window As Form1
+
+    Public Sub New(Optional keepIni As Boolean = False)
+        Environment.CurrentDirectory = Folder
+        If Not keepIni Then IO.File.Delete(IO.Path.Combine(Folder, "SerialCommandTester.ini"))
+        ui = New Thread(Sub()
+                            AddHandler Application.Idle, AddressOf FirstIdle
+                            Global.SerialCommandTester.My.MyApplication.Main(New String() {})
+                        End Sub)
+        ui.SetApartmentState(ApartmentState.STA)
+        ui.Start()
+        If Not shown.WaitOne(10000) Then Throw New TimeoutException()
+    End Sub
+
+    ' The message loop idles once the main form is shown and its Load has run.
+    Private Sub FirstIdle(sender As Object, e As EventArgs)
+        RemoveHandler Application.Idle, AddressOf FirstIdle
+        Window = Global.SerialCommandTester.My.MyProject.Forms.Form1
+        shown.Set()
+    End Sub
+
+    Public ReadOnly Property Ended As Boolean
+        Get
+            Return ui.Join(5000)
+        End Get
+    End Property
+
+    Public Sub Run(action As Action)
+        Window.Invoke(action)
+    End Sub
+
+    Public Function Run(Of T)(getter As Func(Of T)) As T
+        Return CType(Window.Invoke(getter), T)
+    End Function
+
+    ''' <summary>Clicks a button with BeginInvoke, and closes and returns the message box it shows.</summary>
+    Public Function ClickForMessage(button As Func(Of Button)) As String
+        Window.BeginInvoke(New Action(Sub() button().PerformClick()))
+        Dim box = WaitFor(Function() Run(Function() Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")))
+        Return Run(Function()
+                       Dim text = box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box)
+                       box.Close()
+                       Return CStr(text)
+                   End Function)
+    End Function
+
+    ''' <summary>Raises a protected On... event method, as a mouse action on the control would.</summary>
+    Public Shared Sub Raise(target As Control, method As String, args As EventArgs)
+        target.GetType().GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {args})
+    End Sub
+
+    ''' <summary>Waits up to 10 s for a value that is not Nothing or False.</summary>
+    Public Shared Function WaitFor(Of T)(getter As Func(Of T)) As T
+        Dim deadline = DateTime.Now.AddSeconds(10)
+        Do
+            Dim value = getter()
+            If value IsNot Nothing AndAlso Not value.Equals(False) Then Return value
+            Thread.Sleep(50)
+        Loop While DateTime.Now < deadline
+        Throw New TimeoutException()
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If ui.IsAlive Then Window.BeginInvoke(New Action(AddressOf Application.Exit))
+        ui.Join(10000)
+    End Sub
+
+End Class
+
+''' <summary>
+''' A virtual serial pair from socat: COM1 in the output folder, the MT84G stand-in at the far end.
+''' </summary>
+Friend NotInheritable Class Line
+    Implements IDisposable
+
+    Private ReadOnly socat As Process
+
+    Public Sub New()
+        socat = Process.Start(New ProcessStartInfo("socat", "PTY,link=COM1,raw,echo=0 EXEC:""mono MT84G.exe""") With {
+            .WorkingDirectory = App.Folder, .UseShellExecute = False})
+        App.WaitFor(Function() IO.File.Exists(IO.Path.Combine(App.Folder, "COM1")))
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Process.Start("kill", CStr(socat.Id)).WaitForExit()
+        socat.WaitForExit()
+    End Sub
+
+End Class
