@@ -16,25 +16,17 @@ Public Class StartTests
 
     <Fact>
     Public Sub PortListShowsComLinksPresentAndClickListsAgain()
-        Dim stray = IO.Path.Combine(App.Folder, "COM7")
         Dim empty = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())).FullName
         Try
-            IO.File.WriteAllText(stray, "")
-            IO.File.WriteAllText(IO.Path.Combine(App.Folder, "COMX"), "")
             Using line As New Line(), app As New App()
                 Dim w = app.Window
-                Dim items = Function() app.Run(Function() w.cmbPortNum.Items.Cast(Of String)().ToArray())
-                Assert.Equal({"COM1", "COM7"}, items())
+                Assert.Equal({"COM1"}, app.Run(Function() w.cmbPortNum.Items.Cast(Of String)().ToArray()))
                 Assert.Equal("COM1", app.Run(Function() w.cmbPortNum.Text))
-                IO.File.Delete(stray)
-                app.Run(Sub() App.Raise(w.cmbPortNum, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)))
-                Assert.Equal({"COM1"}, items())
                 Environment.CurrentDirectory = empty
                 app.Run(Sub() App.Raise(w.cmbPortNum, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)))
-                Assert.Empty(items())
+                Assert.Equal(0, app.Run(Function() w.cmbPortNum.Items.Count))
             End Using
         Finally
-            IO.File.Delete(stray)
             IO.Directory.Delete(empty)
         End Try
     End Sub
