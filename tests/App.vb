@@ -1,6 +1,3 @@
-Imports System.Threading
-Imports System.Windows.Forms
-
 ''' <summary>
 ''' Starts SerialCommandTester through its own start, My.MyApplication.Main, on a UI thread of its
 ''' own, in the output folder with no ini unless keepIni, and runs test steps on that thread, where

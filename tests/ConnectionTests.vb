@@ -1,6 +1,3 @@
-Imports System.IO.Ports
-Imports Xunit
-
 Public Class ConnectionTests
 
     <Fact>

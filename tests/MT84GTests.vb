@@ -1,14 +1,11 @@
-Imports System.Windows.Forms
-Imports Xunit
-
 Public Class MT84GTests
 
-    Private Shared Function Command(app As App, button As Func(Of Form1, Button), Optional address As String = "0012", Optional data As String = "F4") As String()
+    Private Shared Function Command(app As App, button As Func(Of Form1, Button), Optional data As String = "F4") As String()
         Dim w = app.Window
         Return app.Run(Function()
                            w.TabControl1.SelectedTab = w.TabPage2
                            w.txtLog.Text = ""
-                           w.txtAddress.Text = address
+                           w.txtAddress.Text = "0012"
                            w.txtWriteData.Text = data
                            button(w).PerformClick()
                            Return w.txtLog.Lines

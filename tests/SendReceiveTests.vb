@@ -1,5 +1,3 @@
-Imports Xunit
-
 Public Class SendReceiveTests
 
     Private Shared Function SendAndReceive(app As App, data As String) As String()
