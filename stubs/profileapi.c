@@ -106,7 +106,7 @@ int WritePrivateProfileStringA(const char *section, const char *key, const char 
                                const char *file)
 {
     char path[4096];
-    char *text, *line, *copy, *saveptr;
+    char *text, *line, *copy, *trimmed, *saveptr;
     int in_section = 0, seen = 0, done = 0, header, hit;
     FILE *f;
 
@@ -120,7 +120,8 @@ int WritePrivateProfileStringA(const char *section, const char *key, const char 
     for (line = text ? strtok_r(text, "\r\n", &saveptr) : NULL; line != NULL;
          line = strtok_r(NULL, "\r\n", &saveptr)) {
         copy = strdup(line);
-        hit = is_section(trim(copy), section, &header);
+        trimmed = trim(copy);
+        hit = is_section(trimmed, section, &header);
         if (header) {
             if (in_section && !done) {
                 fprintf(f, "%s=%s\r\n", key, value);
@@ -128,7 +129,7 @@ int WritePrivateProfileStringA(const char *section, const char *key, const char 
             }
             in_section = hit;
             seen |= hit;
-        } else if (in_section && !done && key_value(trim(copy), key) != NULL) {
+        } else if (in_section && !done && key_value(trimmed, key) != NULL) {
             fprintf(f, "%s=%s\r\n", key, value);
             done = 1;
             free(copy);
