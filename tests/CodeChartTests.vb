@@ -11,7 +11,7 @@ Public Class CodeChartTests
                                        Assert.Equal({"65", "41", "01000001", "A"}, Enumerable.Range(0, 4).Select(Function(c) CStr(grid(c, 65).Value)))
                                        For Each column In {0, 1, 3}
                                            grid.CurrentCell = grid(column, 65)
-                                           App.Raise(grid, "OnCellContentDoubleClick", New DataGridViewCellEventArgs(column, 65))
+                                           App.Raise(grid, "OnCellDoubleClick", New DataGridViewCellEventArgs(column, 65))
                                        Next
                                        Return w.SendText.Text
                                    End Function)

@@ -20,7 +20,7 @@ Public Class StartTests
                 Assert.Equal({"COM1"}, app.Run(Function() w.cmbPortNum.Items.Cast(Of String)().ToArray()))
                 Assert.Equal("COM1", app.Run(Function() w.cmbPortNum.Text))
                 Environment.CurrentDirectory = empty
-                app.Run(Sub() App.Raise(w.cmbPortNum, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)))
+                app.Run(Sub() App.Raise(w.cmbPortNum, "OnClick", EventArgs.Empty))
                 Assert.Equal(0, app.Run(Function() w.cmbPortNum.Items.Count))
             End Using
         Finally
