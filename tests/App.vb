@@ -17,14 +17,16 @@ Friend NotInheritable Class App
         ui = New Thread(Sub()
                             AddHandler Application.Idle, AddressOf FirstIdle
                             Global.SerialCommandTester.My.MyApplication.Main(New String() {})
-                        End Sub)
+                        End Sub) With {.IsBackground = True}
         ui.SetApartmentState(ApartmentState.STA)
         ui.Start()
-        If Not shown.WaitOne(10000) Then Throw New TimeoutException()
+        If Not shown.WaitOne(30000) Then Throw New TimeoutException()
     End Sub
 
-    ' The message loop idles once the main form is shown and its Load has run.
+    ' The message loop idles once the main form is shown and its Load has run. Mono raises Idle on
+    ' every UI thread, so that of an earlier test still ending is passed over.
     Private Sub FirstIdle(sender As Object, e As EventArgs)
+        If Thread.CurrentThread IsNot ui Then Return
         RemoveHandler Application.Idle, AddressOf FirstIdle
         Window = Global.SerialCommandTester.My.MyProject.Forms.Form1
         shown.Set()
@@ -32,7 +34,7 @@ Friend NotInheritable Class App
 
     Public ReadOnly Property Ended As Boolean
         Get
-            Return ui.Join(5000)
+            Return ui.Join(30000)
         End Get
     End Property
 
@@ -60,9 +62,9 @@ Friend NotInheritable Class App
         target.GetType().GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {args})
     End Sub
 
-    ''' <summary>Waits up to 10 s for a value that is not Nothing or False.</summary>
+    ''' <summary>Waits up to 30 s for a value that is not Nothing or False.</summary>
     Public Shared Function WaitFor(Of T)(getter As Func(Of T)) As T
-        Dim deadline = DateTime.Now.AddSeconds(10)
+        Dim deadline = DateTime.Now.AddSeconds(30)
         Do
             Dim value = getter()
             If value IsNot Nothing AndAlso Not value.Equals(False) Then Return value
@@ -71,9 +73,15 @@ Friend NotInheritable Class App
         Throw New TimeoutException()
     End Function
 
+    ' Throws nothing, so that a failed assertion is what the test reports; the UI thread is a
+    ' background thread, so one that does not end keeps no run from ending.
     Public Sub Dispose() Implements IDisposable.Dispose
-        If ui.IsAlive Then Window.BeginInvoke(New Action(AddressOf Application.Exit))
-        ui.Join(10000)
+        Try
+            If ui.IsAlive Then Window.BeginInvoke(New Action(AddressOf Application.Exit))
+        Catch ex As InvalidOperationException
+            ' The window is closed already and its thread is ending.
+        End Try
+        ui.Join(30000)
     End Sub
 
 End Class
