@@ -379,14 +379,15 @@ Partial Class Form1
 
     ''' <summary>
     ''' Runs on the serial port's thread, not the UI thread, so the text box is only touched through
-    ''' Invoke.
+    ''' BeginInvoke.
     ''' </summary>
     Private Sub sptComPort_DataReceived(ByVal sender As System.Object, ByVal e As System.IO.Ports.SerialDataReceivedEventArgs) Handles sptComPort.DataReceived
-        ' Holds indexes 0 to 10240, i.e. 10241 bytes per event.
+        ' Holds indexes 0 to 10240, i.e. 10241 bytes, and grows when more bytes wait.
         Dim buf(10240) As Byte         '受信データ用バッファクリア
         ' The 500 ms wait lets the rest of a burst arrive so one event collects and shows it
         ' together.
         System.Threading.Thread.Sleep(500)
+        If Not sptComPort.IsOpen Then Exit Sub                  '待つ間に切断された
 
         'Textクリア
         strBuf = ""
@@ -396,7 +397,8 @@ Partial Class Form1
         While (sptComPort.BytesToRead > 0)                      '受信データがなくなるまでループ　＝　受信バッファがなくなるまで
 
             j = sptComPort.BytesToRead
-            sptComPort.Read(buf, CType(i, Integer), sptComPort.BytesToRead)
+            If i + j > buf.Length Then ReDim Preserve buf(CType(i + j, Integer) - 1)
+            j = sptComPort.Read(buf, CType(i, Integer), CType(j, Integer))
             i = i + j
 
         End While
@@ -431,13 +433,14 @@ Partial Class Form1
         Next
 
         Dim dlgt As New Action(Of String)(AddressOf Set_Text_)
-        ' Invoke blocks this thread until Set_Text_ has finished on the UI thread.
-        Invoke(dlgt, tmpBuf)
+        ' BeginInvoke does not wait for the UI thread, which may be closing the port and waiting for
+        ' this one.
+        BeginInvoke(dlgt, tmpBuf)
 
     End Sub
 
     Private Sub sptComPort_ErrorReceived(ByVal sender As System.Object, ByVal e As System.IO.Ports.SerialErrorReceivedEventArgs) Handles sptComPort.ErrorReceived
-        MessageBox.Show(e.ToString())
+        MessageBox.Show(e.EventType.ToString())
     End Sub
 
     Private Sub Set_Text_(ByVal Message_Str As String)

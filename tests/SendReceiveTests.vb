@@ -27,6 +27,15 @@ Public Class SendReceiveTests
         Using line As New Line(), app As New App()
             app.Run(Sub() app.Window.BtnStart.PerformClick())
             Assert.Equal({"<32>A~<127><160>ｱﾟ<224><130><160>"}, SendAndReceive(app, "<32>A<126><127><160>ｱ<223><224>あ"))
+            Dim w = app.Window, burst = New String("A"c, 30000)
+            SendAndReceive(app, burst)
+            Assert.Equal(burst, App.WaitFor(Function() app.Run(Function() If(w.RecvText.TextLength < burst.Length, Nothing, w.RecvText.Text))))
+            ' As the port's own thread would, while 切断 closes the port during the handler's wait.
+            Dim receive = GetType(Form1).GetMethod("sptComPort_DataReceived", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            Dim serialThread = Tasks.Task.Run(Sub() receive.Invoke(w, {w.sptComPort, Nothing}))
+            Thread.Sleep(100)
+            app.Run(Sub() w.BtnStop.PerformClick())
+            serialThread.Wait()
         End Using
     End Sub
 
