@@ -97,6 +97,10 @@ Partial Class Form1
         Me.BtnSend.Text = "送信"
         Me.BtnSend.UseVisualStyleBackColor = False
         '
+        'sptComPort
+        '
+        Me.sptComPort.ReadTimeout = 1000
+        '
         'BtnClear
         '
         Me.BtnClear.BackColor = System.Drawing.SystemColors.Control

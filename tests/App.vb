@@ -87,15 +87,16 @@ Friend NotInheritable Class App
 End Class
 
 ''' <summary>
-''' A virtual serial pair from socat: COM1 in the output folder, the MT84G stand-in at the far end.
+''' A virtual serial pair from socat: COM1 in the output folder, the MT84G stand-in or the given
+''' command at the far end.
 ''' </summary>
 Friend NotInheritable Class Line
     Implements IDisposable
 
     Private ReadOnly socat As Process
 
-    Public Sub New()
-        socat = Process.Start(New ProcessStartInfo("socat", "PTY,link=COM1,raw,echo=0 EXEC:""mono MT84G.exe""") With {
+    Public Sub New(Optional farEnd As String = "mono MT84G.exe")
+        socat = Process.Start(New ProcessStartInfo("socat", "PTY,link=COM1,raw,echo=0 EXEC:""" & farEnd & """") With {
             .WorkingDirectory = App.Folder, .UseShellExecute = False})
         App.WaitFor(Function() IO.File.Exists(IO.Path.Combine(App.Folder, "COM1")))
     End Sub

@@ -19,6 +19,13 @@ Public Class MT84GTests
             Assert.Equal({"送信: 7E 00 08 01 00 12 F4 BE 13", "応答: 7E 00 08 00 12 F4 00", ""}, Command(app, Function(w) w.btnWrite))
             Assert.Equal({"送信: 7E 00 07 01 00 12 01 64 50", "応答: 7E 00 07 00 12 F4 00", ""}, Command(app, Function(w) w.btnRead))
         End Using
+        ' A device that does not answer: the read gives up and logs why, and the window goes on.
+        Using line As New Line("sleep 60"), app As New App()
+            app.Run(Sub() app.Window.BtnStart.PerformClick())
+            Dim read = Tasks.Task.Run(Function() Command(app, Function(w) w.btnRead))
+            Assert.True(read.Wait(30000))
+            Assert.StartsWith("読み取りエラー: ", read.Result(1))
+        End Using
     End Sub
 
     <Fact>
