@@ -43,7 +43,7 @@ Partial Class Form1
 
         'iniファイルから読み込む
         'ポート番号
-        Dim ComPortNum As String = IniFileIO.GetINIValue("PORTNUM", "COMSET", Application.StartupPath & "\SerialCommandTester.ini", "")
+        Dim ComPortNum As String = IniFileIO.GetINIValue(INI_KEY_PORTNUM, INI_SECTION_COMSET, Application.StartupPath & "\" & APP_INIFILE, "")
         If Not String.IsNullOrEmpty(ComPortNum) Then
             cmbPortNum.Text = ComPortNum
         Else
@@ -68,35 +68,35 @@ Partial Class Form1
         cmbBaudRate.Items.Add("300")
         ' The ini stores list indexes, not values. Index 4 is 57600 only while this list order
         ' stays, and a non-numeric or out-of-range entry throws during Load.
-        cmbBaudRate.SelectedIndex = Integer.Parse(IniFileIO.GetINIValue("BAUD", "COMSET", Application.StartupPath & "\SerialCommandTester.ini", "4"))               '57600bpsデフォルト選択
+        cmbBaudRate.SelectedIndex = Integer.Parse(IniFileIO.GetINIValue(INI_KEY_BAUD, INI_SECTION_COMSET, Application.StartupPath & "\" & APP_INIFILE, "4"))               '57600bpsデフォルト選択
 
         cmbDataBits.Items.Clear()                                                                       'データビットコンボボックス
         cmbDataBits.Items.Add("7")
         cmbDataBits.Items.Add("8")
-        cmbDataBits.SelectedIndex = Integer.Parse(IniFileIO.GetINIValue("DATABITS", "COMSET", Application.StartupPath & "\SerialCommandTester.ini", "1"))           '8ビット固定デフォルト選択
+        cmbDataBits.SelectedIndex = Integer.Parse(IniFileIO.GetINIValue(INI_KEY_DATABITS, INI_SECTION_COMSET, Application.StartupPath & "\" & APP_INIFILE, "1"))           '8ビット固定デフォルト選択
 
         cmbParity.Items.Clear()                                                                         'パリティコンボボックス
         cmbParity.Items.Add("なし")
         cmbParity.Items.Add("Even")
         cmbParity.Items.Add("Odd")
-        cmbParity.SelectedIndex = Integer.Parse(IniFileIO.GetINIValue("PARITY", "COMSET", Application.StartupPath & "\SerialCommandTester.ini", "0"))             'パリティなしデフォルト選択
+        cmbParity.SelectedIndex = Integer.Parse(IniFileIO.GetINIValue(INI_KEY_PARITY, INI_SECTION_COMSET, Application.StartupPath & "\" & APP_INIFILE, "0"))             'パリティなしデフォルト選択
 
         cmbStopBits.Items.Clear()                                                                       '停止ビットコンボボックス
         cmbStopBits.Items.Add("1")
         cmbStopBits.Items.Add("1.5")
         cmbStopBits.Items.Add("2")
-        cmbStopBits.SelectedIndex = Integer.Parse(IniFileIO.GetINIValue("STOPBITS", "COMSET", Application.StartupPath & "\SerialCommandTester.ini", "0"))          '1ビットデフォルト選択
+        cmbStopBits.SelectedIndex = Integer.Parse(IniFileIO.GetINIValue(INI_KEY_STOPBITS, INI_SECTION_COMSET, Application.StartupPath & "\" & APP_INIFILE, "0"))          '1ビットデフォルト選択
 
         cmbHandshake.Items.Clear()                                                                      'フロー制御コンボボックス
         cmbHandshake.Items.Add("なし")
         cmbHandshake.Items.Add("RTS/CTS")
         cmbHandshake.Items.Add("XON/XOFF")
-        cmbHandshake.SelectedIndex = Integer.Parse(IniFileIO.GetINIValue("HANDSHAKE", "COMSET", Application.StartupPath & "\SerialCommandTester.ini", "0"))        'フロー制御なしデフォルト選択
+        cmbHandshake.SelectedIndex = Integer.Parse(IniFileIO.GetINIValue(INI_KEY_HANDSHAKE, INI_SECTION_COMSET, Application.StartupPath & "\" & APP_INIFILE, "0"))        'フロー制御なしデフォルト選択
 
         cmbRts.Items.Clear()                                                                            'RTSコンボボックス
         cmbRts.Items.Add("無効")
         cmbRts.Items.Add("有効")
-        cmbRts.SelectedIndex = Integer.Parse(IniFileIO.GetINIValue("RTS", "COMSET", Application.StartupPath & "\SerialCommandTester.ini", "0"))                   '無効デフォルト選択
+        cmbRts.SelectedIndex = Integer.Parse(IniFileIO.GetINIValue(INI_KEY_RTS, INI_SECTION_COMSET, Application.StartupPath & "\" & APP_INIFILE, "0"))                   '無効デフォルト選択
 
         '画面操作モードのよる設定(ポートクローズモード)
         AllBtnComCloseMode()
@@ -141,13 +141,13 @@ Partial Class Form1
         End If
 
         ' Settings are saved before Open, so they persist even when opening fails.
-        IniFileIO.SetINIValue(cmbPortNum.Text, "PORTNUM", "COMSET", Application.StartupPath & "\SerialCommandTester.ini")                             'ポート番号をiniファイルに書き込み
-        IniFileIO.SetINIValue(CStr(cmbBaudRate.SelectedIndex), "BAUD", "COMSET", Application.StartupPath & "\SerialCommandTester.ini")           'ボーレートをiniファイルに書き込み
-        IniFileIO.SetINIValue(CStr(cmbDataBits.SelectedIndex), "DATABITS", "COMSET", Application.StartupPath & "\SerialCommandTester.ini")       'データビットをiniファイルに書き込み
-        IniFileIO.SetINIValue(CStr(cmbParity.SelectedIndex), "PARITY", "COMSET", Application.StartupPath & "\SerialCommandTester.ini")           'パリティをiniファイルに書き込み
-        IniFileIO.SetINIValue(CStr(cmbStopBits.SelectedIndex), "STOPBITS", "COMSET", Application.StartupPath & "\SerialCommandTester.ini")       'ストップビットをiniファイルに書き込み
-        IniFileIO.SetINIValue(CStr(cmbHandshake.SelectedIndex), "HANDSHAKE", "COMSET", Application.StartupPath & "\SerialCommandTester.ini")     'フロー制御をiniファイルに書き込み
-        IniFileIO.SetINIValue(CStr(cmbRts.SelectedIndex), "RTS", "COMSET", Application.StartupPath & "\SerialCommandTester.ini")                 'RTSをiniファイルに書き込み
+        IniFileIO.SetINIValue(cmbPortNum.Text, INI_KEY_PORTNUM, INI_SECTION_COMSET, Application.StartupPath & "\" & APP_INIFILE)                             'ポート番号をiniファイルに書き込み
+        IniFileIO.SetINIValue(CStr(cmbBaudRate.SelectedIndex), INI_KEY_BAUD, INI_SECTION_COMSET, Application.StartupPath & "\" & APP_INIFILE)           'ボーレートをiniファイルに書き込み
+        IniFileIO.SetINIValue(CStr(cmbDataBits.SelectedIndex), INI_KEY_DATABITS, INI_SECTION_COMSET, Application.StartupPath & "\" & APP_INIFILE)       'データビットをiniファイルに書き込み
+        IniFileIO.SetINIValue(CStr(cmbParity.SelectedIndex), INI_KEY_PARITY, INI_SECTION_COMSET, Application.StartupPath & "\" & APP_INIFILE)           'パリティをiniファイルに書き込み
+        IniFileIO.SetINIValue(CStr(cmbStopBits.SelectedIndex), INI_KEY_STOPBITS, INI_SECTION_COMSET, Application.StartupPath & "\" & APP_INIFILE)       'ストップビットをiniファイルに書き込み
+        IniFileIO.SetINIValue(CStr(cmbHandshake.SelectedIndex), INI_KEY_HANDSHAKE, INI_SECTION_COMSET, Application.StartupPath & "\" & APP_INIFILE)     'フロー制御をiniファイルに書き込み
+        IniFileIO.SetINIValue(CStr(cmbRts.SelectedIndex), INI_KEY_RTS, INI_SECTION_COMSET, Application.StartupPath & "\" & APP_INIFILE)                 'RTSをiniファイルに書き込み
         'ポート名
         sptComPort.PortName = cmbPortNum.Text
 
