@@ -263,41 +263,41 @@ Partial Class Form1
     Private Sub BtnSend_Click(sender As Object, e As EventArgs) Handles BtnSend.Click
         '送信データを"<>"で分解する
         '送信データ　CRLFは置き換えて削除
-        Dim strSndDataBase As String = SendText.Text.ToString().Replace(vbCrLf, "")
+        Dim strSndDataBase As String = SendText.Text.Replace(vbCrLf, "")
         ' Line breaks typed in the box are stripped and never sent. Use <13><10> or [0D][0A] to
         ' send them.
         If strSndDataBase <> "" Then
             Try
                 Dim strSndData As Byte() = Nothing
                 Dim strFlg As String
-                Dim strData As String
+                Dim intData As Integer
                 Dim intCntAdd As Integer
                 Dim cntChg As Integer = 0
                 For i As Integer = 0 To strSndDataBase.Length - 1
                     strFlg = strSndDataBase.Substring(i, 1)
                     If strFlg = "<" Then        '文字+10進数
                         intCntAdd = strSndDataBase.Substring(i + 1).IndexOf(">")
-                        strData = System.Int32.Parse(strSndDataBase.Substring(i + 1, intCntAdd))
+                        intData = System.Int32.Parse(strSndDataBase.Substring(i + 1, intCntAdd))
 
                         ReDim Preserve strSndData(cntChg)
                         ' A value over 255 makes CByte throw. The catch below reports it, but
                         ' bytes already flushed by an earlier {} have been sent.
-                        strSndData(cntChg) = CByte(CInt(strData))
+                        strSndData(cntChg) = CByte(intData)
                         cntChg += 1
                         ' Jumps to the closing bracket; the loop's Next then steps past it.
                         ' Example: "<65>" at i=0 finds '>' at offset 2, so i becomes 3.
                         i = i + intCntAdd + 1
                     ElseIf strFlg = "[" Then    '文字+16進数
                         intCntAdd = strSndDataBase.Substring(i + 1).IndexOf("]")
-                        strData = Convert.ToInt32(strSndDataBase.Substring(i + 1, intCntAdd), 16)
+                        intData = Convert.ToInt32(strSndDataBase.Substring(i + 1, intCntAdd), 16)
 
                         ReDim Preserve strSndData(cntChg)
-                        strSndData(cntChg) = CByte(CInt(strData))
+                        strSndData(cntChg) = CByte(intData)
                         cntChg += 1
                         i = i + intCntAdd + 1
                     ElseIf strFlg = "{" Then    '数字の数×10ミリ秒ウエイト（ディレィ）
                         intCntAdd = strSndDataBase.Substring(i + 1).IndexOf("}")
-                        strData = System.Int32.Parse(strSndDataBase.Substring(i + 1, intCntAdd))
+                        intData = System.Int32.Parse(strSndDataBase.Substring(i + 1, intCntAdd))
                         'ここにWaitを入れる
                         If cntChg > 0 Then
                             ' Bytes collected so far are flushed first so the pause falls between
@@ -305,7 +305,7 @@ Partial Class Form1
                             sptComPort.Write(strSndData, 0, strSndData.Length)
                         End If
                         ' Sleeps on the UI thread, so the form does not respond during the pause.
-                        System.Threading.Thread.Sleep(CInt(strData) * 10)
+                        System.Threading.Thread.Sleep(intData * 10)
 
                         i = i + intCntAdd + 1
                         ' Restarting the count lets the next ReDim Preserve shrink the array, so
@@ -408,7 +408,7 @@ Partial Class Form1
         Dim j1 As Integer
         Dim j2 As Integer
         For j1 = 0 To i - 1
-            j2 = Integer.Parse(buf(j1).ToString)
+            j2 = buf(j1)
 
             ' CR and LF are each shown as a code followed by a line break. Example: 41 0D 0A in
             ' decimal mode gives "A<13>", a break, then "<10>" and another break.
