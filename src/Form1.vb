@@ -117,11 +117,11 @@ Partial Class Form1
         cmbPortNum.Items.Clear()
 
         '使用可能ポートのセット
-        Dim processor As Object = GetObject("winmgmts:\\.\root\cimv2")
+        Dim wmiService As Object = GetObject("winmgmts:\\.\root\cimv2")
         ' Matches device names such as "USB Serial Device (COM3)".
-        Dim processors As Object = processor.ExecQuery("Select * from Win32_PNPEntity Where (Name like '%(COM%)')")
+        Dim serialDevices As Object = wmiService.ExecQuery("Select * from Win32_PNPEntity Where (Name like '%(COM%)')")
         Dim serial_name As String
-        For Each p As Object In processors
+        For Each p As Object In serialDevices
             serial_name = p.Name                                                    ' シリアルポートの名前を取得
             ' "USB Serial Device (COM3)" becomes "(COM3)", then "COM3)", then "COM3". The combo is
             ' Sorted, so "COM10" lists before "COM2".
@@ -268,7 +268,7 @@ Partial Class Form1
         ' send them.
         If strSndDataBase <> "" Then
             Try
-                Dim strSndData As Byte() = Nothing
+                Dim bytSndData As Byte() = Nothing
                 Dim strFlg As String
                 Dim intData As Integer
                 Dim intCntAdd As Integer
@@ -279,10 +279,10 @@ Partial Class Form1
                         intCntAdd = strSndDataBase.Substring(i + 1).IndexOf(">")
                         intData = System.Int32.Parse(strSndDataBase.Substring(i + 1, intCntAdd))
 
-                        ReDim Preserve strSndData(cntChg)
+                        ReDim Preserve bytSndData(cntChg)
                         ' A value over 255 makes CByte throw. The catch below reports it, but
                         ' bytes already flushed by an earlier {} have been sent.
-                        strSndData(cntChg) = CByte(intData)
+                        bytSndData(cntChg) = CByte(intData)
                         cntChg += 1
                         ' Jumps to the closing bracket; the loop's Next then steps past it.
                         ' Example: "<65>" at i=0 finds '>' at offset 2, so i becomes 3.
@@ -291,8 +291,8 @@ Partial Class Form1
                         intCntAdd = strSndDataBase.Substring(i + 1).IndexOf("]")
                         intData = Convert.ToInt32(strSndDataBase.Substring(i + 1, intCntAdd), 16)
 
-                        ReDim Preserve strSndData(cntChg)
-                        strSndData(cntChg) = CByte(intData)
+                        ReDim Preserve bytSndData(cntChg)
+                        bytSndData(cntChg) = CByte(intData)
                         cntChg += 1
                         i = i + intCntAdd + 1
                     ElseIf strFlg = "{" Then    '数字の数×10ミリ秒ウエイト（ディレィ）
@@ -302,7 +302,7 @@ Partial Class Form1
                         If cntChg > 0 Then
                             ' Bytes collected so far are flushed first so the pause falls between
                             ' them and what follows.
-                            sptComPort.Write(strSndData, 0, strSndData.Length)
+                            sptComPort.Write(bytSndData, 0, bytSndData.Length)
                         End If
                         ' Sleeps on the UI thread, so the form does not respond during the pause.
                         System.Threading.Thread.Sleep(intData * 10)
@@ -316,8 +316,8 @@ Partial Class Form1
                         ' A full-width character becomes two bytes here.
                         Dim b As Byte() = System.Text.Encoding.GetEncoding("Shift_JIS").GetBytes(strFlg)
                         For j As Integer = 0 To b.Length - 1
-                            ReDim Preserve strSndData(cntChg)
-                            strSndData(cntChg) = b(j)
+                            ReDim Preserve bytSndData(cntChg)
+                            bytSndData(cntChg) = b(j)
 
                             cntChg += 1
                         Next
@@ -327,7 +327,7 @@ Partial Class Form1
 
                 '送信処理
                 If cntChg > 0 Then
-                    sptComPort.Write(strSndData, 0, strSndData.Length)
+                    sptComPort.Write(bytSndData, 0, bytSndData.Length)
                 End If
 
                 'フォーカスをセットする
