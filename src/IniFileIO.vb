@@ -47,7 +47,7 @@ Public Module IniFileIO
         strBuff = NullTrim(retval, True)
 
         ' A missing key or one holding only spaces both fall back to strDefault.
-        If strBuff = String.Empty Or strBuff = "" Then
+        If strBuff = "" Then
             strBuff = strDefault
         End If
 
