@@ -46,15 +46,21 @@ Friend NotInheritable Class App
         Return CType(Window.Invoke(getter), T)
     End Function
 
-    ''' <summary>Clicks a button with BeginInvoke, and closes and returns the message box it shows.</summary>
+    ''' <summary>
+    ''' Clicks a button with BeginInvoke, closes the message box it shows, and returns the box's text
+    ''' once the click has returned, so that no handler is still inside MessageBox.Show when the test
+    ''' goes on or ends.
+    ''' </summary>
     Public Function ClickForMessage(button As Func(Of Button)) As String
-        Window.BeginInvoke(New Action(Sub() button().PerformClick()))
+        Dim click = Window.BeginInvoke(New Action(Sub() button().PerformClick()))
         Dim box = WaitFor(Function() Run(Function() Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")))
-        Return Run(Function()
-                       Dim text = box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box)
-                       box.Close()
-                       Return CStr(text)
-                   End Function)
+        Dim text = Run(Function()
+                           Dim boxText = box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box)
+                           box.Close()
+                           Return CStr(boxText)
+                       End Function)
+        Window.EndInvoke(click)
+        Return text
     End Function
 
     ''' <summary>Raises a protected On... event method, as a mouse action on the control would.</summary>
